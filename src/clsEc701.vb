@@ -221,7 +221,7 @@ Public Class clsEc701
     ''' </summary>
     Public Sub Calc(Optional ByVal bInitKraft As Boolean = True)
 
-        bPlan = (cPlan = "J")
+        bPlan = (Plan.ValueJN = "J")
         Me.PalTypDataFile.Clear()
         'Gör datastrukturera efter tabellerna
         For Each palTyp As clsPalData In clsPalDataFile.List
