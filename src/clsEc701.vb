@@ -1376,8 +1376,8 @@ Public Class clsEc701
                         Next
 
                         If res Then
-                            summa_min.Add(summa, 1)
-                            summa_max.Add(summa, 1)
+                            summa_min.AddInit(summa, 1)
+                            summa_max.AddInit(summa, 1)
                             res = False
                         Else
                             summa_min.SetMin(summa)

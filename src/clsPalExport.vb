@@ -29,19 +29,19 @@ Public Class clsPalExport
         Return head
     End Function
     ''' <summary>
-    ''' Keeps the pile's data and its axis points: at depth d below the head the axis lies d/lutning
-    ''' out in the Alpha direction; points below the toe are left empty.
+    ''' Keeps the pile's data and its axis points, on the pile axis as GENAQ turns it; points below
+    ''' the toe are left empty.
     ''' </summary>
     Public Sub SetPale(ByVal id As Integer, ByVal alpha As Single, ByVal x As Single, ByVal y As Single, ByVal z As Single,
                        ByVal lutning As Single, ByVal length As Single)
-        Dim tanG As Double = If(lutning = 0, 0, 1 / lutning)
-        Dim djup As Double = Math.Min(m_zmax, length / Math.Sqrt(1 + tanG ^ 2))
-        Dim a As Double = alpha * Math.PI / 180
+        Dim AQ(6, 6) As Single
+        caeApp.Construction.GENAQ(lutning, alpha, AQ)
         m_Pale = New List(Of String) From {Tal(id), LastId.ToString, Tal(alpha), Tal(x), Tal(y), Tal(z), Tal(lutning), Tal(length)}
         m_Krd = New List(Of String)
         For d As Integer = 0 To m_Antalkrd - 1
-            If d <= djup Then
-                m_Krd.AddRange({Tal(CSng(x + d * tanG * Math.Cos(a))), Tal(CSng(y + d * tanG * Math.Sin(a))), Tal(z + d)})
+            ' AQ(1 to 3, 3) is the pile axis in the group axes, so depth d lies d / AQ(3, 3) along it.
+            If d <= Math.Min(m_zmax, length * AQ(3, 3)) Then
+                m_Krd.AddRange({Tal(x + d * AQ(1, 3) / AQ(3, 3)), Tal(y + d * AQ(2, 3) / AQ(3, 3)), Tal(z + d)})
             Else
                 m_Krd.AddRange({"", "", ""})
             End If
