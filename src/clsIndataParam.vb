@@ -15,7 +15,7 @@ Public Class clsIndataParam
         m_Param(Nyckel(id, i, j)) = value
     End Sub
     Public Sub SetIndataParamSingle(ByVal id As enumInPar, ByVal value As Single, ByVal i As Integer, ByVal j As Integer)
-        SetIndataParamText(id, value.ToString("R", CultureInfo.InvariantCulture), i, j)
+        SetIndataParamText(id, value.ToString(CultureInfo.InvariantCulture), i, j)
     End Sub
     Public Function GetIndataParamText(ByVal id As enumInPar, ByVal i As Integer, ByVal j As Integer) As String
         Dim value As String = Nothing

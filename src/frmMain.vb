@@ -4,11 +4,13 @@ Public Class frmMain
 
     ''' <summary>
     ''' Called by each input dialog when shown: Enter presses its OK button, and Esc its third
-    ''' button where one is given.
+    ''' button where one is given. The back button closes the modal dialog as the OK button does,
+    ''' since under Mono the dialog's Hide alone leaves the main window disabled.
     ''' </summary>
     Public Sub SetOkAndBackaButton(ByVal OKButton As Button, ByVal BackaButton As Button, ByVal third As Button)
         Dim dlg As Form = OKButton.FindForm
         dlg.AcceptButton = OKButton
+        BackaButton.DialogResult = OKButton.DialogResult
         If third IsNot Nothing Then dlg.CancelButton = third
     End Sub
 
@@ -120,7 +122,7 @@ Public Class frmMain
         Dim text As String = caeApp.Construction.MouseMove(e.X, e.Y, caeApp.Construction.PalPlanSkiss.DrawObjects)
         If text <> m_ToolTip Then
             m_ToolTip = text
-            ToolTipText.SetToolTip(pnlSkiss, text)
+            If text Is Nothing Then ToolTipText.Hide(pnlSkiss) Else ToolTipText.Show(text, pnlSkiss, e.X + 10, e.Y + 20)
         End If
     End Sub
 End Class

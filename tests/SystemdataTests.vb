@@ -51,14 +51,33 @@ Public Class SystemdataTests
         Assert.Equal(7.0!, f.num)
     End Sub
 
+    ''' <summary>
+    ''' Shows the dialog modally, as the main window does, and runs handling once it is shown;
+    ''' False when the dialog was still open three seconds later.
+    ''' </summary>
+    Private Function Modal(ByVal dlg As dlgSystemdata, ByVal handling As Action) As Boolean
+        Dim stangd As Boolean = True
+        Using vakt As New Timer With {.Interval = 3000}
+            AddHandler vakt.Tick, Sub()
+                                      stangd = False
+                                      dlg.Close()
+                                  End Sub
+            AddHandler dlg.Shown, Sub() dlg.BeginInvoke(handling)
+            vakt.Start()
+            dlg.ShowDialog(caeApp.frm)
+        End Using
+        Return stangd
+    End Function
+
     <Fact>
     Sub Foregaende_OchStangning_GerStatus()
         Ny()
-        Dim dlg As dlgSystemdata = Oppna()
-        Kontroll(Of Button)(dlg, "btnBacka").PerformClick()
+        Dim dlg As New dlgSystemdata
+        Assert.True(Modal(dlg, Sub() Kontroll(Of Button)(dlg, "btnBacka").PerformClick()))
         Assert.Equal(enumDialogStatus.ePrevious, dlg.Status)
-        dlg = Oppna()
-        dlg.Close()
+        Assert.True(caeApp.frm.Enabled)
+        dlg = New dlgSystemdata
+        Assert.True(Modal(dlg, Sub() dlg.Close()))
         Assert.Equal(enumDialogStatus.eBreak, dlg.Status)
     End Sub
 End Class
