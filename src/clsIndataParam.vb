@@ -29,18 +29,34 @@ Public Class clsIndataParam
     End Function
 
     ''' <summary>
-    ''' Writes the columns of table row i, one id for each value.
+    ''' Writes a table: its count under antal, then each row's columns, one id for each column.
     ''' </summary>
-    Public Sub SetIndataParamRad(ByVal id() As enumInPar, ByVal values() As clsFlyttal, ByVal i As Integer)
-        For k As Integer = 0 To id.Length - 1
-            SetIndataParamSingle(id(k), values(k).num, i, 0)
+    Public Sub SetIndataParamTabell(Of T)(ByVal antal As enumInPar, ByVal id() As enumInPar, ByVal rows As List(Of T),
+                                          ByVal kolumner As Func(Of T, clsFlyttal()))
+        SetIndataParamSingle(antal, rows.Count, 0, 0)
+        For i As Integer = 0 To rows.Count - 1
+            Dim values() As clsFlyttal = kolumner(rows(i))
+            For k As Integer = 0 To id.Length - 1
+                SetIndataParamSingle(id(k), values(k).num, i, 0)
+            Next
         Next
     End Sub
-    Public Sub GetIndataParamRad(ByVal id() As enumInPar, ByVal values() As clsFlyttal, ByVal i As Integer)
-        For k As Integer = 0 To id.Length - 1
-            values(k).num = GetIndataParamSingle(id(k), i, 0)
+    ''' <summary>
+    ''' Reads a table written by SetIndataParamTabell into new rows.
+    ''' </summary>
+    Public Function GetIndataParamTabell(Of T As New)(ByVal antal As enumInPar, ByVal id() As enumInPar,
+                                                      ByVal kolumner As Func(Of T, clsFlyttal())) As List(Of T)
+        Dim rows As New List(Of T)
+        For i As Integer = 0 To CInt(GetIndataParamSingle(antal, 0, 0)) - 1
+            Dim row As New T
+            Dim values() As clsFlyttal = kolumner(row)
+            For k As Integer = 0 To id.Length - 1
+                values(k).num = GetIndataParamSingle(id(k), i, 0)
+            Next
+            rows.Add(row)
         Next
-    End Sub
+        Return rows
+    End Function
 
     Public Sub Clear()
         m_Param.Clear()

@@ -26,17 +26,10 @@ Public Class clsLasterFile
         Return List.Count
     End Function
     Public Sub SetIndataParam()
-        caeApp.InputParam.SetIndataParamSingle(enumInPar.ePale_last_antal, List.Count, 0, 0)
-        For i As Integer = 0 To List.Count - 1
-            caeApp.InputParam.SetIndataParamRad(Id, List(i).Kolumner, i)
-        Next
+        caeApp.InputParam.SetIndataParamTabell(enumInPar.ePale_last_antal, Id, List, Function(Last) Last.Kolumner)
     End Sub
     Public Sub GetIndataParam()
         List.Clear()
-        For i As Integer = 0 To CInt(caeApp.InputParam.GetIndataParamSingle(enumInPar.ePale_last_antal, 0, 0)) - 1
-            Dim Last As New clsLast
-            caeApp.InputParam.GetIndataParamRad(Id, Last.Kolumner, i)
-            List.Add(Last)
-        Next
+        List.AddRange(caeApp.InputParam.GetIndataParamTabell(Of clsLast)(enumInPar.ePale_last_antal, Id, Function(Last) Last.Kolumner))
     End Sub
 End Class

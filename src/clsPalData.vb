@@ -92,23 +92,20 @@ Public Class clsPalDataFile
         List.Add(PalData)
     End Sub
     Public Sub SetIndataParam()
-        caeApp.InputParam.SetIndataParamSingle(enumInPar.ePale_paldata_antal, List.Count, 0, 0)
+        caeApp.InputParam.SetIndataParamTabell(enumInPar.ePale_paldata_antal, Id, List, Function(PalData) PalData.Kolumner)
         For i As Integer = 0 To List.Count - 1
             caeApp.InputParam.SetIndataParamText(enumInPar.ePale_paldata_typ, List(i).Typ.Value, i, 0)
             caeApp.InputParam.SetIndataParamText(enumInPar.ePale_paldata_grtyp, List(i).GrTyp.Value, i, 0)
             caeApp.InputParam.SetIndataParamText(enumInPar.ePale_paldata_insp, List(i).Insp.ValueJN, i, 0)
-            caeApp.InputParam.SetIndataParamRad(Id, List(i).Kolumner, i)
         Next
     End Sub
     Public Sub GetIndataParam()
         List.Clear()
-        For i As Integer = 0 To CInt(caeApp.InputParam.GetIndataParamSingle(enumInPar.ePale_paldata_antal, 0, 0)) - 1
-            Dim PalData As New clsPalData
-            PalData.Typ.Value = caeApp.InputParam.GetIndataParamText(enumInPar.ePale_paldata_typ, i, 0)
-            PalData.GrTyp.Value = caeApp.InputParam.GetIndataParamText(enumInPar.ePale_paldata_grtyp, i, 0)
-            PalData.Insp.ValueJN = caeApp.InputParam.GetIndataParamText(enumInPar.ePale_paldata_insp, i, 0)
-            caeApp.InputParam.GetIndataParamRad(Id, PalData.Kolumner, i)
-            List.Add(PalData)
+        List.AddRange(caeApp.InputParam.GetIndataParamTabell(Of clsPalData)(enumInPar.ePale_paldata_antal, Id, Function(PalData) PalData.Kolumner))
+        For i As Integer = 0 To List.Count - 1
+            List(i).Typ.Value = caeApp.InputParam.GetIndataParamText(enumInPar.ePale_paldata_typ, i, 0)
+            List(i).GrTyp.Value = caeApp.InputParam.GetIndataParamText(enumInPar.ePale_paldata_grtyp, i, 0)
+            List(i).Insp.ValueJN = caeApp.InputParam.GetIndataParamText(enumInPar.ePale_paldata_insp, i, 0)
         Next
     End Sub
 End Class

@@ -36,16 +36,11 @@ Public Class clsPalFile
         List.Add(pale)
     End Sub
     Public Sub SetIndataParam()
-        caeApp.InputParam.SetIndataParamSingle(enumInPar.ePale_palar_antal, List.Count, 0, 0)
-        For i As Integer = 0 To List.Count - 1
-            caeApp.InputParam.SetIndataParamRad(Id, List(i).Kolumner, i)
-        Next
+        caeApp.InputParam.SetIndataParamTabell(enumInPar.ePale_palar_antal, Id, List, Function(pale) pale.Kolumner)
     End Sub
     Public Sub GetIndataParam()
         List.Clear()
-        For i As Integer = 0 To CInt(caeApp.InputParam.GetIndataParamSingle(enumInPar.ePale_palar_antal, 0, 0)) - 1
-            Dim pale As New clsPale
-            caeApp.InputParam.GetIndataParamRad(Id, pale.Kolumner, i)
+        For Each pale As clsPale In caeApp.InputParam.GetIndataParamTabell(Of clsPale)(enumInPar.ePale_palar_antal, Id, Function(p) p.Kolumner)
             Add(pale)
         Next
     End Sub
