@@ -101,12 +101,14 @@ Public Class frmMain
 
     ''' <summary>
     ''' Each report item holds its enumReportType in Tag.
+    ''' The box's selection is cleared first: under Mono, replacing a scrolled text that is selected throws.
     ''' </summary>
     Private Sub mnuRapport_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuRapport.Click, mnuDeformationer.Click,
             mnuPalcentrum.Click, mnuPalkrafter1.Click, mnuPalkrafter2.Click, mnuLastkombinationer.Click
         caeApp.Construction.ReportType = CType(CType(sender, ToolStripMenuItem).Tag, enumReportType)
         caeApp.Doc = New clsDokument
         caeApp.Construction.Report()
+        txtRapport.Select(0, 0)
         txtRapport.Text = caeApp.Doc.Text
     End Sub
 

@@ -49,4 +49,16 @@ Public Class RapportTests
         doc.AddText("rubrik.....@")
         Assert.Equal({"   7   ab     " & (1.23).ToString("F2") & "  6", " 12    x", "", "rubrik....."}, doc.Text.Split({vbCrLf}, StringSplitOptions.None))
     End Sub
+
+    <Fact>
+    Sub NastaRapport_EfterMarkeradText()
+        Ny()
+        Meny("mnuTestdata")
+        Rapport("mnuRapport")
+        Dim txt As TextBox = Kontroll(Of TextBox)(caeApp.frm, "txtRapport")
+        txt.Focus()
+        txt.SelectAll()
+        Application.DoEvents()
+        Assert.Contains(Rapport("mnuPalcentrum"), Function(r) r.Trim = "xc        yc        zx        zy")
+    End Sub
 End Class
