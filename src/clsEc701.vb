@@ -544,7 +544,7 @@ Public Class clsEc701
 
         Dim pz(6), lp(6), dm(8) As Single
         Dim lengd As Single
-        Dim fs As IO.StreamWriter
+        Dim fs As IO.StreamWriter = Nothing
         Dim Ppd As clsPalData
 
         Try
@@ -595,6 +595,7 @@ Public Class clsEc701
             fs.Close()
 
         Catch ex As Exception
+            If fs IsNot Nothing Then fs.Close()
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Rymdpålgrupp : Export till fil")
         End Try
 
