@@ -678,17 +678,17 @@ Public Class clsEc701
 
             GENAQ(LUTA, ALPHA, AQ)
 
-            MATGGR(6, 6, 6, CQ, AQ, EQ)
+            MATGGR(NDOF, NDOF, NDOF, CQ, AQ, EQ)
 
             ' EQT is the transpose of EQ, so KEQT = KQ * EQ^T and EKQ = EQ * KQ * EQ^T.
-            MATTRN(6.0!, 6, EQ, EQT)
+            MATTRN(NDOF, NDOF, EQ, EQT)
 
-            MATGGR(6, 6, 6, KQ, EQT, KEQT)
-            MATGGR(6, 6, 6, EQ, KEQT, EKQ)
+            MATGGR(NDOF, NDOF, NDOF, KQ, EQT, KEQT)
+            MATGGR(NDOF, NDOF, NDOF, EQ, KEQT, EKQ)
 
 
-            For L = 1 To 6
-                For J = 1 To 6
+            For L = 1 To NDOF
+                For J = 1 To NDOF
                     GT(L, J) = GT(L, J) + EKQ(L, J)
                 Next J
             Next L
@@ -719,7 +719,7 @@ Public Class clsEc701
 
         'SPARA RESULTAT =======================================
         For J = 1 To NLAST
-            For I = 1 To 6
+            For I = 1 To NDOF
                 efq(I) = CSng(SFLQ(I, J))
             Next I
             PalGruppDeformationer.Save(J, efq)
@@ -739,8 +739,8 @@ Public Class clsEc701
 
             GENAQ(LUTA, ALPHA, AQ)
 
-            MATGGR(6, 6, 6, CQ, AQ, EQ)
-            MATTRN(6.0!, 6, EQ, EQT)
+            MATGGR(NDOF, NDOF, NDOF, CQ, AQ, EQ)
+            MATTRN(NDOF, NDOF, EQ, EQT)
 
             For K = 1 To NLAST
                 For L = 1 To NDOF
@@ -983,19 +983,16 @@ Public Class clsEc701
     End Sub
 
     ''' <summary>
-    ''' Writes the transpose of MATA into MATB for the 1-based M by N block. M is a Single and is
-    ''' rounded to an integer first. MATB must not be MATA, or entries would be overwritten before
-    ''' they are copied.
+    ''' Writes the transpose of MATA into MATB for the 1-based M by N block. MATB must not be MATA,
+    ''' or entries would be overwritten before they are copied.
     ''' </summary>
-    Public Sub MATTRN(ByRef M As Single, ByRef N As Integer, ByRef MATA(,) As Single, ByRef MATB(,) As Single)
+    Public Sub MATTRN(ByRef M As Integer, ByRef N As Integer, ByRef MATA(,) As Single, ByRef MATB(,) As Single)
         'This macro calculates the transpose of the matrix [n,m] giving [m,n] from the 
         'matrix [m,n].
         'calculated. Matrix A is the input, MATB the result
-        Dim MI As Integer
         Dim I As Integer
         Dim J As Integer
-        MI = CInt(M)
-        For I = 1 To MI
+        For I = 1 To M
             For J = 1 To N
                 MATB(J, I) = MATA(I, J)
             Next J
