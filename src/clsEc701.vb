@@ -365,7 +365,7 @@ Public Class clsEc701
     ''' </summary>
     Public Sub WritePalkrafter2Skv(ByVal szFilePath As String)
         Dim File As New clsFileXMLBuffert
-        Dim PaleNr As Integer, Last As Integer = 1
+        Dim PaleNr As Integer
         Dim Lkma As Integer
         Dim value As Single
 
@@ -387,8 +387,7 @@ Public Class clsEc701
             PaleNr = pale.Id + 1
             row = PaleNr.ToString("0") + ";"
             For Lkma = 0 To Lasterfile.Antal - 1
-                Last = Lkma + 1
-                PalKraft(Last, PaleNr, value)
+                PalKraft(Lkma + 1, PaleNr, value)
                 row += value.ToString("0") + ";"
             Next
             File.AdRow(row)
@@ -542,7 +541,7 @@ Public Class clsEc701
     Public Sub Export2csv(ByVal szFilePath As String, ByVal zmax As Single)
         Dim PalExport As New clsPalExport
 
-        Dim pz(6), lp(6), dm(8) As Single
+        Dim pz(6), lp(6), dm(M) As Single
         Dim lengd As Single
         Dim fs As IO.StreamWriter = Nothing
         Dim Ppd As clsPalData
@@ -568,8 +567,8 @@ Public Class clsEc701
             ' One CSV row per pile and load case, with piles in the outer loop and load cases in
             ' the inner loop.
             For Each pale As clsPale In clsPalFile.List
-                For Useing_LoadID = 1 To Lasterfile.Antal()
-                    PalExport.LastId = Useing_LoadID
+                For iLast = 1 To Lasterfile.Antal()
+                    PalExport.LastId = iLast
                     Ppd = clsPalDataFile.List(pale.Key.num)
                     Dim lengd2 = Ppd.lengd.num
                     If pale.IsLengdDefined Then
@@ -577,16 +576,14 @@ Public Class clsEc701
                     End If
 
                     PalExport.SetPale(pale.Id + 1, pale.Alpha.num, pale.xcrd.num, pale.ycrd.num, pale.zcrd.num, pale.Lutning.num, lengd2)
-                    With Ppd
-                        PalExport.SetPaltypData(Me.PalTypDataFile.Item(pale.Key.num))
-                    End With
+                    PalExport.SetPaltypData(Me.PalTypDataFile.Item(pale.Key.num))
                     Pale_Id = pale.Id + 1
-                    PalKrafter.Load(Pale_Id, Useing_LoadID, pz)
+                    PalKrafter.Load(Pale_Id, iLast, pz)
                     Dim TypData = GetPalTypData(Pale_Id)
                     ' The eight MAXVM values go to SetKrafter, which is why dm is sized 0 to 8.
                     MAXVM(TypData, pz, dm)
                     PalExport.SetKrafter(dm)
-                    PalDeformationer.Load(Pale_Id, Useing_LoadID, lp)
+                    PalDeformationer.Load(Pale_Id, iLast, lp)
                     PalExport.SetDeformationer(lp)
                     fs.WriteLine(PalExport.MkCsv())
 
@@ -1537,7 +1534,7 @@ Public Class clsEc701
     ''' zeroed values. The output arrays are 0-based by pile, while PalKrafter is addressed from 1.
     ''' </summary>
     Public Sub CalcMaxMinKraft(ByRef lNLast As Integer, ByRef lNPalar As Integer, ByRef fMaxKraft() As Single, ByRef fMinKraft() As Single)
-        Dim fm(8) As Single, fms(6) As Single
+        Dim fm(M) As Single, fms(6) As Single
 
         For ipale As Integer = 1 To lNPalar
             For iLast As Integer = 1 To lNLast
