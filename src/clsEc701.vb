@@ -698,7 +698,7 @@ Public Class clsEc701
         '=============================================
         For N = 1 To NLAST
             Laster701(N, X1F, X3F, X5F, FX, FY, FZ)
-            Debug.Print(CStr(N) & vbTab & CStr(X1F) & vbTab & CStr(X3F) & vbTab & CStr(X5F) & vbTab & CStr(FX) & vbTab & CStr(FY) & vbTab & CStr(FZ))
+            Debug.Print(N & vbTab & X1F & vbTab & X3F & vbTab & X5F & vbTab & FX & vbTab & FY & vbTab & FZ)
             ' Rows 1 to 3 of each load column meet the translational rows of GT and rows 4 to 6
             ' the rotational rows. Keep these assignments in step with that order.
             FLQ(1, N) = X1F
@@ -764,7 +764,7 @@ Public Class clsEc701
                 Next L
 
                 PalKrafter.Save(M, K, FQ)
-                Debug.Print(CStr(M) & vbTab & CStr(K) & vbTab & CStr(FQ(1)) & vbTab & CStr(FQ(2)) & vbTab & CStr(FQ(3)) & vbTab & CStr(FQ(4)) & vbTab & CStr(FQ(5)) & vbTab & CStr(FQ(6)))
+                Debug.Print(M & vbTab & K & vbTab & FQ(1) & vbTab & FQ(2) & vbTab & FQ(3) & vbTab & FQ(4) & vbTab & FQ(5) & vbTab & FQ(6))
             Next K
 
         Next M
@@ -784,9 +784,9 @@ Public Class clsEc701
         For i = 1 To 6
             CQ(i, i) = 1.0!
         Next i
-        CQ(4, 4) = CSng(Inspand)
-        CQ(5, 5) = CSng(Inspand)
-        CQ(6, 6) = CSng(Inspand)
+        CQ(4, 4) = Inspand
+        CQ(5, 5) = Inspand
+        CQ(6, 6) = Inspand
         CQ(4, 2) = -Z3
         CQ(4, 3) = Z2
         CQ(5, 1) = Z3

@@ -45,7 +45,7 @@ Public Class dlgSystemdata
 
     Private Sub chkPlan_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkPlan.Click
         ' Any nonzero Plan.lValue counts as checked when the dialog opens.
-        caeApp.Construction.Plan.Value = CBool(IIf(chkPlan.Checked, 1, 0))
+        caeApp.Construction.Plan.Value = chkPlan.Checked
         ' All six boxes are reloaded from the model after the mode change.
         Skriv()
     End Sub
