@@ -44,7 +44,6 @@ Public Class clsEc701
     Protected mCalculated As Boolean = False
     Protected mMaxMinCalculated As Boolean = False
     Protected bMaxMinPalKrafterCalculated As Boolean
-    Private cPlan As String
     Private bPlan As Boolean
     Protected mReportType As enumReportType
 
@@ -1092,8 +1091,6 @@ Public Class clsEc701
 
         Dim i As Integer
 
-        Dim eps(10) As Single    'Normaltöjning
-
         Dim rubindata(2) As String
         Dim rubEC5b(2) As String
         Dim rubEC5c(2) As String
@@ -1324,11 +1321,10 @@ Public Class clsEc701
         Dim fms(6) As Single
         Dim i As Integer
         Dim summa As clsPalRes
-        Dim res, skrivrubrik As Boolean
+        Dim res As Boolean
         Dim summa_min, summa_max As New clsPalRes
         Dim row As String, rubrik(3) As String
 
-        skrivrubrik = True
         rubrik(0) = "Utskrift lastkombinationer...................................@"
         rubrik(1) = "             Kraft...................  Moment........................."
         rubrik(2) = " Lkb   Påle     Vx    Vy   Vmax    N      Mx    My  Minsp Mmax     z      T "
@@ -1354,7 +1350,6 @@ Public Class clsEc701
                             caeApp.Doc.AddText(rubrik(1))
                             caeApp.Doc.AddText(rubrik(2))
                             caeApp.Doc.AddText(rubrik(3))
-                            skrivrubrik = False
                         End If
                         summa = New clsPalRes()
                         Dim lastPalKrafter As New clsPalRes
